@@ -12,6 +12,7 @@ Namespace ASP
     <System.Runtime.CompilerServices.CompilerGlobalScope()>
     Public Class radiology_radiologyorderacceptance_aspx
         Inherits Global.Radiology_OrderAcceptance
+        Implements System.Web.SessionState.IRequiresSessionState
 
         ''' <summary>
         ''' These are shared by all instances: the page's stored text, the wrapped dependency list,
