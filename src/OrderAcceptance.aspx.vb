@@ -149,7 +149,7 @@ Public Class Radiology_OrderAcceptance
                     SpnVip.InnerText = LBLvip.Text
                     LBLemergency.Text = objSeg.Select("BMC_ER='Y'").Count()
                     SpnEmerg.InnerText = LBLemergency.Text
-                    LBLhp.Text = objSeg.Select("BMC_PRIORITY='H'").Count()
+                    LBLhp.Text = objSeg.Select("BMC_PRIORITY='Y'").Count()
 
                     LBLtotal.Text = objSeg.Rows.Count
                 End If
@@ -170,8 +170,8 @@ Public Class Radiology_OrderAcceptance
                         RunScript("$('span[id*=LBLvip]').parent().css('background-color', 'orange');")
                         RunScript("$('span[id*=LBLvip]').parent().next('div').css('background-color', 'orange');")
                     Case "vvip"
-                        RunScript("$('span[id*=LBLvvip]').parent().css('background-color', 'orange');")
-                        RunScript("$('span[id*=LBLvvip]').parent().next('div').css('background-color', 'orange');")
+                        RunScript("$('span[id*=LBlvvip]').parent().css('background-color', 'orange');")
+                        RunScript("$('span[id*=LBlvvip]').parent().next('div').css('background-color', 'orange');")
                     Case "emergency"
                         RunScript("$('span[id*=LBLemergency]').parent().css('background-color', 'orange');")
                         RunScript("$('span[id*=LBLemergency]').parent().next('div').css('background-color', 'orange');")
@@ -325,11 +325,11 @@ Public Class Radiology_OrderAcceptance
 
     Public Sub fixDefaultFilterDatePeriod()
         Dim objRadBll As New RadiologyBLL
-        txtTdate.Value = DateTime.Now.ToString("dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture)
+        txtTdate.Value = DateTime.Now.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
         Dim numDays As Integer = objRadBll.GetRADBackdaysParameter(CType(Session("HoCode"), String))
         numDays = numDays * -1
         Dim fDate As Date = Now.Date.AddDays(numDays)
-        txtFdate.Value = fDate.ToString("dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture)
+        txtFdate.Value = fDate.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
 
     End Sub
 
