@@ -40,7 +40,7 @@ mkdir -p "$RUN/tmp"
 nginx -p "$RUN" -c "$RUN/nginx.conf"
 URL="http://127.0.0.1:$PORT/Radiology/RadiologyOrderAcceptance.aspx?Module=RAD"
 for i in $(seq 1 60); do
-    curl -s -o /dev/null "http://127.0.0.1:$PORT/Login.aspx" && break
+    curl -sf -o /dev/null "http://127.0.0.1:$PORT/Login.aspx" && break
     sleep 1
 done
 echo "$URL"
