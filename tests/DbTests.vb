@@ -28,7 +28,7 @@ Public Class DbTests
             " INSERT INTO billdetl (bmc_slno, bmc_cnt, pd_code, bmc_ordno) VALUES (@p0, 1, @p12, @p13)", v)
     End Sub
 
-    Private Function Sql(ByVal strSql As String, ParamArray v() As Object) As DataTable
+    Friend Shared Function Sql(ByVal strSql As String, ParamArray v() As Object) As DataTable
         Dim objTable As New DataTable
         Using objCon As New NpgsqlConnection(System.Configuration.ConfigurationManager.ConnectionStrings("DBConnection").ConnectionString),
               objCmd As New NpgsqlCommand(strSql, objCon), objAdapter As New NpgsqlDataAdapter(objCmd)

@@ -7,14 +7,11 @@ Public Class PageTests
 
     Public Sub New()
         Dim strDir As String = AppDomain.CurrentDomain.BaseDirectory
-        Sql(IO.File.ReadAllText(IO.Path.Combine(strDir, "schema.sql")) & IO.File.ReadAllText(IO.Path.Combine(strDir, "sample.sql")))
+        DbTests.Sql(IO.File.ReadAllText(IO.Path.Combine(strDir, "schema.sql")) & IO.File.ReadAllText(IO.Path.Combine(strDir, "sample.sql")))
     End Sub
 
-    Private Shared Function Sql(ByVal strSql As String) As String
-        Using objCon As New NpgsqlConnection(System.Configuration.ConfigurationManager.ConnectionStrings("DBConnection").ConnectionString)
-            objCon.Open()
-            Return Convert.ToString(New NpgsqlCommand(strSql, objCon).ExecuteScalar())
-        End Using
+    Private Shared Function Scalar(ByVal strSql As String) As String
+        Return Convert.ToString(DbTests.Sql(strSql).Rows(0)(0))
     End Function
 
     Private Function Send(ByVal url As String, Optional ByVal body As String = Nothing, Optional ByVal type As String = "application/x-www-form-urlencoded") As HttpResponseMessage
@@ -148,8 +145,8 @@ Public Class PageTests
         html = PostBack(html, "BTNUpdate", "ctl02$DRPfilimsize", "F2", "ctl02$txtNoOfFilim", "3")
         Assert.Contains("BarcodePrintConfirmation();", html)
         Assert.Contains("$('#divSaveMessage').text('Data Updated')", html)
-        Assert.Equal("2:1:CT1:F2:3:ADMIN|3:1:CT2:-:0:ADMIN", Sql("SELECT string_agg(concat_ws(':', bmc_slno, bmc_cnt, bmc_ordno, coalesce(fl_code, '-'), bmn_films, bmc_accuser), '|' ORDER BY bmc_slno) FROM billdetl WHERE bmc_ordno IS NOT NULL"))
-        Assert.Equal("2", Sql("SELECT lastserial FROM radserial WHERE ho_code = 'HO1' AND yr = " & Today.Year))
+        Assert.Equal("2:1:CT1:F2:3:ADMIN|3:1:CT2:-:0:ADMIN", Scalar("SELECT string_agg(concat_ws(':', bmc_slno, bmc_cnt, bmc_ordno, coalesce(fl_code, '-'), bmn_films, bmc_accuser), '|' ORDER BY bmc_slno) FROM billdetl WHERE bmc_ordno IS NOT NULL"))
+        Assert.Equal("2", Scalar("SELECT lastserial FROM radserial WHERE ho_code = 'HO1' AND yr = " & Today.Year))
         Assert.Equal("3", Values(Open(), "hidSerialNo"))
     End Sub
 
