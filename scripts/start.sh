@@ -17,6 +17,7 @@ setsid nohup fastcgi-mono-server4 /applications=/:"$PWD/src/" /socket=tcp:127.0.
     >"$RUN/fastcgi.log" 2>&1 </dev/null &
 echo $! >"$RUN/fastcgi.pid"
 cat >"$RUN/nginx.conf" <<CONF
+user $(id -un);
 pid $RUN/nginx.pid;
 error_log $RUN/nginx-error.log;
 events {}
