@@ -358,7 +358,7 @@ Public Class Radiology_OrderAcceptance
                         sb.AppendLine("<Ul>")
                     End If
                     For Each drRow As DataRow In objInfo.Rows
-                        sb.AppendLine("<li><a href=""javascript:InsertPatientTypes('" & drRow("ptc_desc").ToString() & "','" & drRow("pt_code") & "');"">" & Regex.Replace(drRow("ptc_desc").ToString(), paramData("sFilter").Replace(".", "\."), "<span style='color:red'>" & HttpUtility.HtmlEncode(paramData("sFilter").ToString()) & "</span>", (RegexOptions.IgnoreCase)) & "</a></li>")
+                        sb.AppendLine("<li><a href=""javascript:InsertPatientTypes('" & drRow("ptc_desc").ToString() & "','" & drRow("pt_code") & "');"">" & Regex.Replace(drRow("ptc_desc").ToString(), Regex.Escape(paramData("sFilter")), "<span style='color:red'>" & HttpUtility.HtmlEncode(paramData("sFilter").ToString()) & "</span>", (RegexOptions.IgnoreCase)) & "</a></li>")
                     Next
                     If objInfo.Rows.Count > 0 Then
                         sb.AppendLine("</Ul>")
@@ -372,7 +372,7 @@ Public Class Radiology_OrderAcceptance
                         sb.AppendLine("<Ul>")
                     End If
                     For Each drRow As DataRow In objInfo.Rows
-                        sb.AppendLine("<li><a href=""javascript:InsertDoctor('" & drRow("DocName").ToString() & "','" & drRow("DoCode") & "');"">" & Regex.Replace(drRow("DocName").ToString(), paramData("sFilter").Replace(".", "\."), "<span style='color:red'>" & HttpUtility.HtmlEncode(paramData("sFilter").ToString()) & "</span>", (RegexOptions.IgnoreCase)) & "</a></li>")
+                        sb.AppendLine("<li><a href=""javascript:InsertDoctor('" & drRow("DocName").ToString() & "','" & drRow("DoCode") & "');"">" & Regex.Replace(drRow("DocName").ToString(), Regex.Escape(paramData("sFilter")), "<span style='color:red'>" & HttpUtility.HtmlEncode(paramData("sFilter").ToString()) & "</span>", (RegexOptions.IgnoreCase)) & "</a></li>")
                     Next
                     If objInfo.Rows.Count > 0 Then
                         sb.AppendLine("</Ul>")
@@ -392,7 +392,7 @@ Public Class Radiology_OrderAcceptance
                         sb.AppendLine("<Ul>")
                     End If
                     For Each drRow As DataRow In objInfo.Rows
-                        sb.AppendLine("<li><a href=""javascript:InsertInvestigation('" & drRow("PDC_DESC").ToString() & "','" & drRow("pd_code") & "');"">" & Regex.Replace(drRow("PDC_DESC").ToString(), paramData("sFilter").Replace(".", "\."), "<span style='color:red'>" & HttpUtility.HtmlEncode(paramData("sFilter").ToString()) & "</span>", (RegexOptions.IgnoreCase)) & "</a></li>")
+                        sb.AppendLine("<li><a href=""javascript:InsertInvestigation('" & drRow("PDC_DESC").ToString() & "','" & drRow("pd_code") & "');"">" & Regex.Replace(drRow("PDC_DESC").ToString(), Regex.Escape(paramData("sFilter")), "<span style='color:red'>" & HttpUtility.HtmlEncode(paramData("sFilter").ToString()) & "</span>", (RegexOptions.IgnoreCase)) & "</a></li>")
                     Next
                     If objInfo.Rows.Count > 0 Then
                         sb.AppendLine("</Ul>")
@@ -587,7 +587,7 @@ Public Class Radiology_OrderAcceptance
         Dim placeHoldertoFocuscmbWiseSelection As ListItem
         Dim leastOptions As String = "BW,PW,PNW"
         If Not IsNothing(Request.Item("SearchSelection")) Then
-            If leastOptions.Contains(Request.Item("SearchSelection")) Then
+            If leastOptions.Split(","c).Contains(Request.Item("SearchSelection")) Then
                 placeHoldertoFocuscmbWiseSelection = cmbWiseSelection.Items.FindByValue(Request.Item("SearchSelection").Trim())
             Else
                 placeHoldertoFocuscmbWiseSelection = cmbWiseSelection.Items.FindByValue("BW")
