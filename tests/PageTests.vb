@@ -164,7 +164,7 @@ Public Class PageTests
         Assert.Contains("InsertDoctor(\u0027JOHN MATHEW\u0027,\u0027D02\u0027)", PageMethod("LoadAjax", "{""paramData"":{""Type"":""Doctor"",""sFilter"":""jo""}}"))
         Assert.Contains("InsertPatientTypes(\u0027VVIP\u0027,\u0027VV\u0027)", PageMethod("LoadAjax", "{""paramData"":{""Type"":""PatientType"",""sFilter"":""vv""}}"))
         Assert.Contains("InsertInvestigation(\u0027USG ABDOMEN\u0027,\u0027US01\u0027)", PageMethod("LoadAjax", "{""paramData"":{""Type"":""Investigation"",""sFilter"":""usg""}}"))
-        DbTests.Sql("INSERT INTO procmast VALUES ('CT03', 'CT BRAIN (PLAIN)', 'CT')")
+        DbTests.Sql("INSERT INTO procmast VALUES (@p0, @p1, @p2)", "CT03", "CT BRAIN (PLAIN)", "CT")
         Assert.Contains("InsertInvestigation(\u0027CT BRAIN (PLAIN)\u0027,\u0027CT03\u0027)", PageMethod("LoadAjax", "{""paramData"":{""Type"":""Investigation"",""sFilter"":""(plain""}}"))
         Assert.Contains("No Data Found", PageMethod("LoadAjax", "{""paramData"":{""Type"":""Investigation"",""sFilter"":""zzz""}}"))
         Assert.Equal("{""d"":""""}", PageMethod("LoadAjax", "{""paramData"":{""Type"":""Doctor"",""sFilter"":""zzz""}}"))
