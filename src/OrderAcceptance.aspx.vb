@@ -81,9 +81,9 @@ Public Class Radiology_OrderAcceptance
     Sub InitializeContents(Optional ByVal sFilter As String = "")
         Try
             Dim objRadiologyBll As New RadiologyBLL()
-            Dim objSeg As New DataTable()
-            Dim objSeg1 As New DataTable()
-            Dim objserail As New DataTable
+            Dim objTests As New DataTable()
+            Dim objFilmSizes As New DataTable()
+            Dim objSerial As New DataTable
             Dim dtFromDate As DateTime = Nothing
             Dim dtToDate As DateTime = Nothing
 
@@ -104,25 +104,25 @@ Public Class Radiology_OrderAcceptance
             Dim objSettingsBll As New SettingsBLL
             objHospitalSettingsDto = objSettingsBll.GetHospitalSettings()
 
-            objSeg = objRadiologyBll.GetListOfTestForOrderAcceptance(Session("OutletCode"), Trim(hdnNSCode.Value), dtFromDate, dtToDate, Session("HoCode"), sFilter, Trim(hdnFilterTxt.Value))
-            objSeg1 = objRadiologyBll.GetFilmSize()
+            objTests = objRadiologyBll.GetListOfTestForOrderAcceptance(Session("OutletCode"), Trim(hdnNSCode.Value), dtFromDate, dtToDate, Session("HoCode"), sFilter, Trim(hdnFilterTxt.Value))
+            objFilmSizes = objRadiologyBll.GetFilmSize()
 
-            objserail = objRadiologyBll.GetNextOrderNo(Now.Year, Trim(Session("HoCode")))
-            If objSeg.Rows.Count > 0 Then
-                objSeg.Columns.Add("PtImgPAth")
-                For Each drRow As DataRow In objSeg.Rows
+            objSerial = objRadiologyBll.GetNextOrderNo(Now.Year, Trim(Session("HoCode")))
+            If objTests.Rows.Count > 0 Then
+                objTests.Columns.Add("PtImgPAth")
+                For Each drRow As DataRow In objTests.Rows
 
                     drRow("PtImgPAth") = objHospitalSettingsDto.WebImagePath.ToString
                 Next
 
 
-                rptRadiology.DataSource = objSeg
+                rptRadiology.DataSource = objTests
                 rptRadiology.DataBind()
                 Dim iRows As Integer
                 For iRows = 0 To rptRadiology.Items.Count - 1
                     Dim DrpDown As New DropDownList
                     DrpDown = rptRadiology.Items(iRows).FindControl("DRPfilimsize")
-                    DrpDown.DataSource = objSeg1
+                    DrpDown.DataSource = objFilmSizes
                     DrpDown.DataTextField = "flc_desc"
                     DrpDown.DataValueField = "fl_Code"
                     DrpDown.DataBind()
@@ -133,29 +133,29 @@ Public Class Radiology_OrderAcceptance
                     CType(rptRadiology.Items(iRows).FindControl("txtNoOfFilim"), TextBox).Enabled = False
                 Next
                 If Len(hdnFilterTxt.Value.Trim()) > 0 Then
-                    SpnOp.InnerText = objSeg.Select("BMC_IPOP='O'").Count()
-                    SpnIp.InnerText = objSeg.Select("BMC_IPOP='I'").Count()
-                    SpnVVip.InnerText = objSeg.Select("PTC_PTTYPE='VV'").Count()
-                    SpnVip.InnerText = objSeg.Select("PTC_PTTYPE='VI'").Count()
-                    SpnEmerg.InnerText = objSeg.Select("BMC_ER='Y'").Count()
+                    SpnOp.InnerText = objTests.Select("BMC_IPOP='O'").Count()
+                    SpnIp.InnerText = objTests.Select("BMC_IPOP='I'").Count()
+                    SpnVVip.InnerText = objTests.Select("PTC_PTTYPE='VV'").Count()
+                    SpnVip.InnerText = objTests.Select("PTC_PTTYPE='VI'").Count()
+                    SpnEmerg.InnerText = objTests.Select("BMC_ER='Y'").Count()
                 Else
-                    LBLop.Text = objSeg.Select("BMC_IPOP='O'").Count()
+                    LBLop.Text = objTests.Select("BMC_IPOP='O'").Count()
                     SpnOp.InnerText = LBLop.Text
-                    LBLip.Text = objSeg.Select("BMC_IPOP='I'").Count()
+                    LBLip.Text = objTests.Select("BMC_IPOP='I'").Count()
                     SpnIp.InnerText = LBLip.Text
-                    LBlvvip.Text = objSeg.Select("PTC_PTTYPE='VV'").Count()
+                    LBlvvip.Text = objTests.Select("PTC_PTTYPE='VV'").Count()
                     SpnVVip.InnerText = LBlvvip.Text
-                    LBLvip.Text = objSeg.Select("PTC_PTTYPE='VI'").Count()
+                    LBLvip.Text = objTests.Select("PTC_PTTYPE='VI'").Count()
                     SpnVip.InnerText = LBLvip.Text
-                    LBLemergency.Text = objSeg.Select("BMC_ER='Y'").Count()
+                    LBLemergency.Text = objTests.Select("BMC_ER='Y'").Count()
                     SpnEmerg.InnerText = LBLemergency.Text
-                    LBLhp.Text = objSeg.Select("BMC_PRIORITY='Y'").Count()
+                    LBLhp.Text = objTests.Select("BMC_PRIORITY='Y'").Count()
 
-                    LBLtotal.Text = objSeg.Rows.Count
+                    LBLtotal.Text = objTests.Rows.Count
                 End If
                 LBLselectedCNT.Text = "Selected Count : 0"
 
-                hidSerialNo.Value = Trim(objserail.Rows(0)("RadSerial"))
+                hidSerialNo.Value = Trim(objSerial.Rows(0)("RadSerial"))
                 Select Case hdnFilterTxt.Value.Trim()
                     Case "ip"
                         RunScript("$('span[id*=LBLip]').parent().css('background-color', 'orange');")
@@ -198,7 +198,7 @@ Public Class Radiology_OrderAcceptance
                 LBLvip.Text = 0
                 LBLemergency.Text = 0
                 LBLhp.Text = 0
-                LBLtotal.Text = objSeg.Rows.Count
+                LBLtotal.Text = objTests.Rows.Count
             End If
 
         Catch ex As Exception
@@ -217,10 +217,10 @@ Public Class Radiology_OrderAcceptance
     Protected Sub BTNprocess_ServerClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTNprocess.ServerClick
         Try
             Dim IsSelected As Boolean = False
-            Dim iRows As Integer, lnSerail As Integer
-            lnSerail = Val(Trim(hidSerialNo.Value))
+            Dim iRows As Integer, lnSerial As Integer
+            lnSerial = Val(Trim(hidSerialNo.Value))
 
-            Dim GenarateSerial As Boolean = False
+            Dim GenerateSerial As Boolean = False
             For iRows = 0 To rptRadiology.Items.Count - 1
                 If CType(rptRadiology.Items(iRows).FindControl("chkSelect"), HtmlInputCheckBox).Checked = True Then
                     IsSelected = True
@@ -233,20 +233,20 @@ Public Class Radiology_OrderAcceptance
                         End If
                     End If
 
-                    If GenarateSerial = True Then
-                        lnSerail = Val(lnSerail) + 1
+                    If GenerateSerial = True Then
+                        lnSerial = Val(lnSerial) + 1
                     End If
                     Dim lblOrderNo As New Label
                     lblOrderNo = rptRadiology.Items(iRows).FindControl("lblOrderNo")
-                    lblOrderNo.Text = Trim(CType(rptRadiology.Items(iRows).FindControl("hidPrefixChar"), HtmlInputHidden).Value) & Trim(lnSerail)
-                    If GenarateSerial = False Then
-                        GenarateSerial = True
+                    lblOrderNo.Text = Trim(CType(rptRadiology.Items(iRows).FindControl("hidPrefixChar"), HtmlInputHidden).Value) & Trim(lnSerial)
+                    If GenerateSerial = False Then
+                        GenerateSerial = True
                     End If
                     CType(rptRadiology.Items(iRows).FindControl("chkSelect"), HtmlInputCheckBox).Disabled = True
                 End If
             Next iRows
 
-            hidLastSerial.Value = Trim(lnSerail)
+            hidLastSerial.Value = Trim(lnSerial)
             If IsSelected = True Then
                 BTNUpdate.Enabled = True
                 RunScript("SetPagination();reEnableDropDownANDtext();DateFunction();")
@@ -264,7 +264,7 @@ Public Class Radiology_OrderAcceptance
         Try
             Dim boolToCheckProcessed As Boolean = False
             hdnFilterTxt.Value = ""
-            Dim lstOrderAcception As New List(Of RadiologyOrderAcceptanceDTO)
+            Dim lstOrderAcceptance As New List(Of RadiologyOrderAcceptanceDTO)
             Dim objRadiologyBll As New RadiologyBLL()
             Dim IsSelected As Boolean = False
             Dim iRows As Integer
@@ -288,13 +288,13 @@ Public Class Radiology_OrderAcceptance
                         objOrderAcceptanceDTO.SerialNo = Trim(CType(rptRadiology.Items(iRows).FindControl("lblOrderNo"), Label).Text)
                         objOrderAcceptanceDTO.PrefixChar = Trim(CType(rptRadiology.Items(iRows).FindControl("hidPrefixChar"), HtmlInputHidden).Value)
                         objOrderAcceptanceDTO.User = Trim(Session("UserCode"))
-                        lstOrderAcception.Add(objOrderAcceptanceDTO)
+                        lstOrderAcceptance.Add(objOrderAcceptanceDTO)
                     End If
                 End If
             Next iRows
             If boolToCheckProcessed = True Then
                 Dim boolBillUpdated As Boolean
-                boolBillUpdated = objRadiologyBll.UpdateOrderAcceptance(lstOrderAcception, Right(Trim(hidLastSerial.Value), 6), Now.Year, Trim(Session("HoCode")))
+                boolBillUpdated = objRadiologyBll.UpdateOrderAcceptance(lstOrderAcceptance, Right(Trim(hidLastSerial.Value), 6), Now.Year, Trim(Session("HoCode")))
                 If boolBillUpdated Then
                     objGenFun.RunScript(Me, "BarcodePrintConfirmation();", True)
                     objGenFun.RunScript(Me, "$('#divSaveMessage').text('Data Updated');$('#divSaveMessage').show().delay(500).fadeOut('medium');", False)
@@ -378,7 +378,7 @@ Public Class Radiology_OrderAcceptance
                         sb.AppendLine("</Ul>")
                     End If
                 Case "Investigation"
-                    Dim objLabBll As New RadiologyBLL
+                    Dim objRadBLL As New RadiologyBLL
                     If (IsNothing(HttpContext.Current.Session("OutletCode"))) Then
                         sb.AppendLine("<Ul>")
                         sb.AppendLine("<li><a><span style='color:red'>Session Expired</span></a><li>")
@@ -386,7 +386,7 @@ Public Class Radiology_OrderAcceptance
                         Return sb.ToString()
 
                     End If
-                    objInfo = objLabBll.GetInvestigations(HttpContext.Current.Session("OutletCode"), HttpContext.Current.Session("HoCode"), paramData("sFilter").ToUpper().Replace("'", "''"))
+                    objInfo = objRadBLL.GetInvestigations(HttpContext.Current.Session("OutletCode"), HttpContext.Current.Session("HoCode"), paramData("sFilter").ToUpper().Replace("'", "''"))
                     'use the HoCode in master tables calling.
                     If objInfo.Rows.Count > 0 Then
                         sb.AppendLine("<Ul>")
@@ -459,7 +459,7 @@ Public Class Radiology_OrderAcceptance
 
     Sub FillProcedures()
         Try
-            Dim objDataTable As New DataTable, lstrNurseStation As String = "", ActiveCss As String = "", CheheckedCss As String = ""
+            Dim objDataTable As New DataTable, lstrNurseStation As String = "", ActiveCss As String = "", CheckedCss As String = ""
             Dim ResultString As String = "", iCount As Integer = 0, ilabOPIP As Integer = 0, lstrProGroupsCode As String = ""
             objDataTable.Clear()
 
@@ -476,17 +476,17 @@ Public Class Radiology_OrderAcceptance
                     If hdnNSCode.Value <> "" Then
                         If hdnNSCode.Value.Contains(objrow("PG_CODE").ToString()) Then
                             ActiveCss = " class='Active' "
-                            CheheckedCss = " checked='checked' "
+                            CheckedCss = " checked='checked' "
                         Else
                             ActiveCss = ""
-                            CheheckedCss = ""
+                            CheckedCss = ""
                         End If
                     Else
                         ActiveCss = " class='Active' "
-                        CheheckedCss = " checked='checked' "
+                        CheckedCss = " checked='checked' "
                     End If
                     iCount = iCount + 1
-                    ResultString = ResultString & "<li data-Nscode=" & objrow("PG_CODE") & "><a href='#' " & ActiveCss & "><input type='checkbox' " & CheheckedCss & " id=chkProcedure" & iCount.ToString & " style='float: left;margin-right: 19px;top: 3px;'/><label for=chkProcedure" & iCount.ToString & ">" & Trim(StrConv(Trim(objrow("PGC_DESC")), VbStrConv.ProperCase)) & "</label></a></li>"
+                    ResultString = ResultString & "<li data-Nscode=" & objrow("PG_CODE") & "><a href='#' " & ActiveCss & "><input type='checkbox' " & CheckedCss & " id=chkProcedure" & iCount.ToString & " style='float: left;margin-right: 19px;top: 3px;'/><label for=chkProcedure" & iCount.ToString & ">" & Trim(StrConv(Trim(objrow("PGC_DESC")), VbStrConv.ProperCase)) & "</label></a></li>"
                     lstrProGroupsCode = lstrProGroupsCode & objrow("PG_CODE").ToString() & ","
                 Next
                 ResultString = ResultString & "</ul>"
@@ -585,9 +585,9 @@ Public Class Radiology_OrderAcceptance
 
     Sub FocuscmbWiseSelection()
         Dim placeHoldertoFocuscmbWiseSelection As ListItem
-        Dim leastOptions As String = "BW,PW,PNW"
+        Dim searchOptions As String = "BW,PW,PNW"
         If Not IsNothing(Request.Item("SearchSelection")) Then
-            If leastOptions.Split(","c).Contains(Request.Item("SearchSelection")) Then
+            If searchOptions.Split(","c).Contains(Request.Item("SearchSelection")) Then
                 placeHoldertoFocuscmbWiseSelection = cmbWiseSelection.Items.FindByValue(Request.Item("SearchSelection").Trim())
             Else
                 placeHoldertoFocuscmbWiseSelection = cmbWiseSelection.Items.FindByValue("BW")
