@@ -81,9 +81,9 @@ Public Class Radiology_OrderAcceptance
     Sub InitializeContents(Optional ByVal sFilter As String = "")
         Try
             Dim objRadiologyBll As New RadiologyBLL()
-            Dim objTests As New DataTable()
-            Dim objFilmSizes As New DataTable()
-            Dim objSerial As New DataTable
+            Dim objTests As DataTable
+            Dim objFilmSizes As DataTable
+            Dim objSerial As DataTable
             Dim dtFromDate As DateTime = Nothing
             Dim dtToDate As DateTime = Nothing
 
@@ -120,8 +120,7 @@ Public Class Radiology_OrderAcceptance
                 rptRadiology.DataBind()
                 Dim iRows As Integer
                 For iRows = 0 To rptRadiology.Items.Count - 1
-                    Dim DrpDown As New DropDownList
-                    DrpDown = rptRadiology.Items(iRows).FindControl("DRPfilimsize")
+                    Dim DrpDown As DropDownList = rptRadiology.Items(iRows).FindControl("DRPfilimsize")
                     DrpDown.DataSource = objFilmSizes
                     DrpDown.DataTextField = "flc_desc"
                     DrpDown.DataValueField = "fl_Code"
@@ -234,10 +233,9 @@ Public Class Radiology_OrderAcceptance
                     End If
 
                     If GenerateSerial = True Then
-                        lnSerial = Val(lnSerial) + 1
+                        lnSerial = lnSerial + 1
                     End If
-                    Dim lblOrderNo As New Label
-                    lblOrderNo = rptRadiology.Items(iRows).FindControl("lblOrderNo")
+                    Dim lblOrderNo As Label = rptRadiology.Items(iRows).FindControl("lblOrderNo")
                     lblOrderNo.Text = Trim(CType(rptRadiology.Items(iRows).FindControl("hidPrefixChar"), HtmlInputHidden).Value) & Trim(lnSerial)
                     If GenerateSerial = False Then
                         GenerateSerial = True
@@ -326,7 +324,7 @@ Public Class Radiology_OrderAcceptance
     Public Sub fixDefaultFilterDatePeriod()
         Dim objRadBll As New RadiologyBLL
         txtTdate.Value = DateTime.Now.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
-        Dim numDays As Integer = objRadBll.GetRADBackdaysParameter(CType(Session("HoCode"), String))
+        Dim numDays As Integer = objRadBll.GetRADBackdaysParameter(Session("HoCode"))
         numDays = numDays * -1
         Dim fDate As Date = Now.Date.AddDays(numDays)
         txtFdate.Value = fDate.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
@@ -335,13 +333,9 @@ Public Class Radiology_OrderAcceptance
 
     <WebMethod()> _
     Public Shared Function LoadAjax(paramData As Dictionary(Of String, String)) As String
-        Dim objPAssBLL As New PAssessmentBLL
-        Dim objInvestigationBLL As New InvestigationBLL()
-        Dim objInsurance As New InsuranceBLL
-        Dim objInfo As New DataTable
+        Dim objInfo As DataTable
 
         Dim sb As New StringBuilder()
-        sb.Append("")
         Try
             If (IsNothing(HttpContext.Current.Session("OutletCode"))) Then
                 sb.AppendLine("<Ul>")
@@ -358,7 +352,7 @@ Public Class Radiology_OrderAcceptance
                         sb.AppendLine("<Ul>")
                     End If
                     For Each drRow As DataRow In objInfo.Rows
-                        sb.AppendLine("<li><a href=""javascript:InsertPatientTypes('" & drRow("ptc_desc").ToString() & "','" & drRow("pt_code") & "');"">" & Regex.Replace(drRow("ptc_desc").ToString(), Regex.Escape(paramData("sFilter")), "<span style='color:red'>" & HttpUtility.HtmlEncode(paramData("sFilter").ToString()) & "</span>", (RegexOptions.IgnoreCase)) & "</a></li>")
+                        sb.AppendLine("<li><a href=""javascript:InsertPatientTypes('" & drRow("ptc_desc").ToString() & "','" & drRow("pt_code") & "');"">" & Regex.Replace(drRow("ptc_desc").ToString(), Regex.Escape(paramData("sFilter")), "<span style='color:red'>" & HttpUtility.HtmlEncode(paramData("sFilter")) & "</span>", (RegexOptions.IgnoreCase)) & "</a></li>")
                     Next
                     If objInfo.Rows.Count > 0 Then
                         sb.AppendLine("</Ul>")
@@ -372,7 +366,7 @@ Public Class Radiology_OrderAcceptance
                         sb.AppendLine("<Ul>")
                     End If
                     For Each drRow As DataRow In objInfo.Rows
-                        sb.AppendLine("<li><a href=""javascript:InsertDoctor('" & drRow("DocName").ToString() & "','" & drRow("DoCode") & "');"">" & Regex.Replace(drRow("DocName").ToString(), Regex.Escape(paramData("sFilter")), "<span style='color:red'>" & HttpUtility.HtmlEncode(paramData("sFilter").ToString()) & "</span>", (RegexOptions.IgnoreCase)) & "</a></li>")
+                        sb.AppendLine("<li><a href=""javascript:InsertDoctor('" & drRow("DocName").ToString() & "','" & drRow("DoCode") & "');"">" & Regex.Replace(drRow("DocName").ToString(), Regex.Escape(paramData("sFilter")), "<span style='color:red'>" & HttpUtility.HtmlEncode(paramData("sFilter")) & "</span>", (RegexOptions.IgnoreCase)) & "</a></li>")
                     Next
                     If objInfo.Rows.Count > 0 Then
                         sb.AppendLine("</Ul>")
@@ -392,7 +386,7 @@ Public Class Radiology_OrderAcceptance
                         sb.AppendLine("<Ul>")
                     End If
                     For Each drRow As DataRow In objInfo.Rows
-                        sb.AppendLine("<li><a href=""javascript:InsertInvestigation('" & drRow("PDC_DESC").ToString() & "','" & drRow("pd_code") & "');"">" & Regex.Replace(drRow("PDC_DESC").ToString(), Regex.Escape(paramData("sFilter")), "<span style='color:red'>" & HttpUtility.HtmlEncode(paramData("sFilter").ToString()) & "</span>", (RegexOptions.IgnoreCase)) & "</a></li>")
+                        sb.AppendLine("<li><a href=""javascript:InsertInvestigation('" & drRow("PDC_DESC").ToString() & "','" & drRow("pd_code") & "');"">" & Regex.Replace(drRow("PDC_DESC").ToString(), Regex.Escape(paramData("sFilter")), "<span style='color:red'>" & HttpUtility.HtmlEncode(paramData("sFilter")) & "</span>", (RegexOptions.IgnoreCase)) & "</a></li>")
                     Next
                     If objInfo.Rows.Count > 0 Then
                         sb.AppendLine("</Ul>")
@@ -459,15 +453,13 @@ Public Class Radiology_OrderAcceptance
 
     Sub FillProcedures()
         Try
-            Dim objDataTable As New DataTable, lstrNurseStation As String = "", ActiveCss As String = "", CheckedCss As String = ""
-            Dim ResultString As String = "", iCount As Integer = 0, ilabOPIP As Integer = 0, lstrProGroupsCode As String = ""
-            objDataTable.Clear()
+            Dim objDataTable As DataTable, ActiveCss As String = "", CheckedCss As String = ""
+            Dim ResultString As String = "", iCount As Integer = 0, lstrProGroupsCode As String = ""
 
             Dim ObjBllLab As New LabResultBLL
 
             objDataTable = ObjBllLab.GetProcedureGroups(Request.Item("Module"), Session("UserCode"))
 
-            Dim Hdns As String = hdnNSCode.Value
             If objDataTable.Rows.Count > 0 Then
                 ResultString = "<span style=""line-height: 10px;margin-top: 0px;width: 285px;"" class='DocSelTitle'><input type='checkbox' id='ChkAll' runat='server' style='float: left;margin-right: 20px;margin-top: -1px;margin-left: 24px;'/>Change Procedure Group</span> <img id='imgNurseClose' src='../Img/whiteclose.png' title='Close' class='BoxClose' style='background: rgb(100, 93, 93);width: 20px;height: 20px;margin-right: 6px;margin-top:16px;opacity: 100;'><ul>"
 
