@@ -269,14 +269,11 @@ Namespace ASP
             CType(__ctrl, IAttributeAccessor).SetAttribute("style", "position: absolute; left: 22%; width: 39%;")
             Dim __parser As IParserAccessor = __ctrl
             __parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                <span id="""" class=""UserName"" style=""cursor: default; margin-left: 10px; font-size: 12px;" & vbCrLf & "                    padding-right: 30px; font-weight: bold; color: Black"">From</span>" & vbCrLf & "                "))
-            Dim fromDate As HtmlInputText = Me.__BuildControltxtFdate()
-            __parser.AddParsedSubObject(fromDate)
+            __parser.AddParsedSubObject(Me.__BuildControltxtFdate())
             __parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                <span id="""" class=""UserName"" style=""cursor: default; margin-left: 10px; font-size: 12px;" & vbCrLf & "                    padding-right: 30px; font-weight: bold; color: Black"">To</span>" & vbCrLf & "                "))
-            Dim toDate As HtmlInputText = Me.__BuildControltxtTdate()
-            __parser.AddParsedSubObject(toDate)
+            __parser.AddParsedSubObject(Me.__BuildControltxtTdate())
             __parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                "))
-            Dim showButton As HtmlInputButton = Me.__BuildControlbtnshow()
-            __parser.AddParsedSubObject(showButton)
+            __parser.AddParsedSubObject(Me.__BuildControlbtnshow())
             __parser.AddParsedSubObject(New LiteralControl(vbCrLf & "            "))
             Return __ctrl
         End Function
@@ -318,13 +315,10 @@ Namespace ASP
             CType(__ctrl, IAttributeAccessor).SetAttribute("class", "Search")
             CType(__ctrl, IAttributeAccessor).SetAttribute("style", "width: 10%;")
             CType(__ctrl, IAttributeAccessor).SetAttribute("tabindex", "4")
-            Dim billItem As ListItem = Me.__BuildControl__control4()
             Dim __parser As IParserAccessor = __ctrl
-            __parser.AddParsedSubObject(billItem)
-            Dim patientIdItem As ListItem = Me.__BuildControl__control5()
-            __parser.AddParsedSubObject(patientIdItem)
-            Dim patientNameItem As ListItem = Me.__BuildControl__control6()
-            __parser.AddParsedSubObject(patientNameItem)
+            __parser.AddParsedSubObject(Me.__BuildControl__control4())
+            __parser.AddParsedSubObject(Me.__BuildControl__control5())
+            __parser.AddParsedSubObject(Me.__BuildControl__control6())
             Return __ctrl
         End Function
 
@@ -417,19 +411,13 @@ Namespace ASP
             CType(__ctrl, IAttributeAccessor).SetAttribute("class", "Search")
             CType(__ctrl, IAttributeAccessor).SetAttribute("style", "width: 9%;")
             CType(__ctrl, IAttributeAccessor).SetAttribute("tabindex", "6")
-            Dim noTypeItem As ListItem = Me.__BuildControl__control7()
             Dim __parser As IParserAccessor = __ctrl
-            __parser.AddParsedSubObject(noTypeItem)
-            Dim cashItem As ListItem = Me.__BuildControl__control8()
-            __parser.AddParsedSubObject(cashItem)
-            Dim complimentaryItem As ListItem = Me.__BuildControl__control9()
-            __parser.AddParsedSubObject(complimentaryItem)
-            Dim creditItem As ListItem = Me.__BuildControl__control10()
-            __parser.AddParsedSubObject(creditItem)
-            Dim inpatientItem As ListItem = Me.__BuildControl__control11()
-            __parser.AddParsedSubObject(inpatientItem)
-            Dim opCreditItem As ListItem = Me.__BuildControl__control12()
-            __parser.AddParsedSubObject(opCreditItem)
+            __parser.AddParsedSubObject(Me.__BuildControl__control7())
+            __parser.AddParsedSubObject(Me.__BuildControl__control8())
+            __parser.AddParsedSubObject(Me.__BuildControl__control9())
+            __parser.AddParsedSubObject(Me.__BuildControl__control10())
+            __parser.AddParsedSubObject(Me.__BuildControl__control11())
+            __parser.AddParsedSubObject(Me.__BuildControl__control12())
             Return __ctrl
         End Function
 
@@ -478,13 +466,10 @@ Namespace ASP
             CType(__ctrl, IAttributeAccessor).SetAttribute("class", "Search")
             CType(__ctrl, IAttributeAccessor).SetAttribute("style", "width: 7%;")
             CType(__ctrl, IAttributeAccessor).SetAttribute("tabindex", "7")
-            Dim allItem As ListItem = Me.__BuildControl__control13()
             Dim __parser As IParserAccessor = __ctrl
-            __parser.AddParsedSubObject(allItem)
-            Dim opItem As ListItem = Me.__BuildControl__control14()
-            __parser.AddParsedSubObject(opItem)
-            Dim ipItem As ListItem = Me.__BuildControl__control15()
-            __parser.AddParsedSubObject(ipItem)
+            __parser.AddParsedSubObject(Me.__BuildControl__control13())
+            __parser.AddParsedSubObject(Me.__BuildControl__control14())
+            __parser.AddParsedSubObject(Me.__BuildControl__control15())
             Return __ctrl
         End Function
 
@@ -585,7 +570,7 @@ Namespace ASP
             CType(__ctrl, IAttributeAccessor).SetAttribute("Style", "top: 8px;")
             __ctrl.ImageUrl = "~/img/search.png"
             __ctrl.ID = "btnSearch"
-            __ctrl.TabIndex = CShort(11)
+            __ctrl.TabIndex = 11
             ' AccessKey "R" matches the "[Alt+R]" tooltip, so the two must change together.
             __ctrl.AccessKey = "R"
             __ctrl.ToolTip = "Search [Alt+R]"
@@ -648,8 +633,7 @@ Namespace ASP
             ' the select-all box and then 749 more characters. It ends at 45854, where the body
             ' text begins.
             __parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(43153, 1952, True))
-            Dim selectAll As HtmlInputCheckBox = Me.__BuildControl__control17()
-            __parser.AddParsedSubObject(selectAll)
+            __parser.AddParsedSubObject(Me.__BuildControl__control17())
             __parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(45105, 749, True))
         End Sub
 
@@ -722,7 +706,7 @@ Namespace ASP
             ' HTML-encoded as one string. Only the image name is checked for DBNull. A null
             ' PtImgPAth converts to an empty string, which gives a source starting with
             ' "/PatientPhoto/". A null image name falls back to nophoto.png.
-            target.SetDataBoundString(1, System.Convert.ToString(If(Not IsDBNull(container.DataItem("PTC_PATIENTIMAGENAME")), "<img src='" & System.Web.HttpUtility.HtmlEncode(System.Convert.ToString(container.DataItem("PtImgPAth"), System.Globalization.CultureInfo.CurrentCulture) & "/PatientPhoto/" & System.Convert.ToString(container.DataItem("PTC_PATIENTIMAGENAME"), System.Globalization.CultureInfo.CurrentCulture)) & "' style='width:20px;vertical-align: bottom;'/>", "<img src='../img/nophoto.png'  style='width:20px;vertical-align: bottom;' />"), System.Globalization.CultureInfo.CurrentCulture))
+            target.SetDataBoundString(1, If(Not IsDBNull(container.DataItem("PTC_PATIENTIMAGENAME")), "<img src='" & System.Web.HttpUtility.HtmlEncode(System.Convert.ToString(container.DataItem("PtImgPAth"), System.Globalization.CultureInfo.CurrentCulture) & "/PatientPhoto/" & System.Convert.ToString(container.DataItem("PTC_PATIENTIMAGENAME"), System.Globalization.CultureInfo.CurrentCulture)) & "' style='width:20px;vertical-align: bottom;'/>", "<img src='../img/nophoto.png'  style='width:20px;vertical-align: bottom;' />"))
             target.SetDataBoundString(2, System.Web.HttpUtility.HtmlEncode(System.Convert.ToString(container.DataItem("PTC_NAME"), System.Globalization.CultureInfo.CurrentCulture)))
         End Sub
 
@@ -859,8 +843,8 @@ Namespace ASP
             ' shows as "02:05 PM". The AM/PM marker still comes from the current culture. The
             ' title is in single quotes and is not encoded, so this pattern must never produce a
             ' quote character.
-            target.SetDataBoundString(0, System.Convert.ToString(Format(container.DataItem("bmd_date"), "dd/MM/yyyy hh:mm tt"), System.Globalization.CultureInfo.CurrentCulture))
-            target.SetDataBoundString(1, System.Convert.ToString(Format(container.DataItem("bmd_date"), "dd/MM/yyyy hh:mm tt"), System.Globalization.CultureInfo.CurrentCulture))
+            target.SetDataBoundString(0, Format(container.DataItem("bmd_date"), "dd/MM/yyyy hh:mm tt"))
+            target.SetDataBoundString(1, Format(container.DataItem("bmd_date"), "dd/MM/yyyy hh:mm tt"))
         End Sub
 
         <System.Diagnostics.DebuggerNonUserCode()>
@@ -938,7 +922,7 @@ Namespace ASP
             target.SetDataBoundString(1, System.Web.HttpUtility.HtmlEncode(System.Convert.ToString(container.DataItem("pdc_desc"), System.Globalization.CultureInfo.CurrentCulture)))
             ' A DBNull PRODESC hides the second line. Any other value, even an empty string, shows
             ' it with a leading dash.
-            target.SetDataBoundString(2, System.Convert.ToString(If(IsDBNull(container.DataItem("PRODESC")), "display:none;", "display:block;font-size: 91%;"), System.Globalization.CultureInfo.CurrentCulture))
+            target.SetDataBoundString(2, If(IsDBNull(container.DataItem("PRODESC")), "display:none;", "display:block;font-size: 91%;"))
             target.SetDataBoundString(3, System.Web.HttpUtility.HtmlEncode(System.Convert.ToString(container.DataItem("PRODESC"), System.Globalization.CultureInfo.CurrentCulture)))
         End Sub
 
@@ -1061,22 +1045,22 @@ Namespace ASP
             ' CStr throws on DBNull, so the null check has to come before StrConv, and a null name
             ' shows as an empty cell. The title keeps the raw text while the cell shows proper
             ' case; for example, "GENERAL WARD" becomes "General Ward".
-            target.SetDataBoundString(1, System.Web.HttpUtility.HtmlEncode(System.Convert.ToString(If(Not IsDBNull(container.DataItem("doc_name")), StrConv(CStr(container.DataItem("doc_name")), VbStrConv.ProperCase), ""), System.Globalization.CultureInfo.CurrentCulture)))
+            target.SetDataBoundString(1, System.Web.HttpUtility.HtmlEncode(If(Not IsDBNull(container.DataItem("doc_name")), StrConv(CStr(container.DataItem("doc_name")), VbStrConv.ProperCase), "")))
             target.SetDataBoundString(2, System.Web.HttpUtility.HtmlEncode(System.Convert.ToString(container.DataItem("Outletname"), System.Globalization.CultureInfo.CurrentCulture)))
-            target.SetDataBoundString(3, System.Web.HttpUtility.HtmlEncode(System.Convert.ToString(If(Not IsDBNull(container.DataItem("Outletname")), StrConv(CStr(container.DataItem("Outletname")), VbStrConv.ProperCase), ""), System.Globalization.CultureInfo.CurrentCulture)))
+            target.SetDataBoundString(3, System.Web.HttpUtility.HtmlEncode(If(Not IsDBNull(container.DataItem("Outletname")), StrConv(CStr(container.DataItem("Outletname")), VbStrConv.ProperCase), "")))
             ' When bmc_ipop is "O" or "I", exactly one of the OP and IP badges shows. These are
             ' the same codes the cmbOPIP filter posts. Any other code hides both badges.
-            target.SetDataBoundString(4, System.Convert.ToString(If(container.DataItem("bmc_ipop") = "O", "display:block;", "display:none;"), System.Globalization.CultureInfo.CurrentCulture))
-            target.SetDataBoundString(5, System.Convert.ToString(If(container.DataItem("bmc_ipop") = "I", "display:block;", "display:none;"), System.Globalization.CultureInfo.CurrentCulture))
+            target.SetDataBoundString(4, If(container.DataItem("bmc_ipop") = "O", "display:block;", "display:none;"))
+            target.SetDataBoundString(5, If(container.DataItem("bmc_ipop") = "I", "display:block;", "display:none;"))
             ' AndAlso stops before the comparison when PTC_PTTYPE is DBNull, so a patient with no
             ' type shows neither image. "VV" shows the VVIP image and "VI" the VIP image; any
             ' other value shows neither.
-            target.SetDataBoundString(6, System.Convert.ToString(If(container.DataItem("PTC_PTTYPE") IsNot DBNull.Value AndAlso container.DataItem("PTC_PTTYPE") = "VV", "display:inline;margin-top:4px;", "display:none;"), System.Globalization.CultureInfo.CurrentCulture))
-            target.SetDataBoundString(7, System.Convert.ToString(If(container.DataItem("PTC_PTTYPE") IsNot DBNull.Value AndAlso container.DataItem("PTC_PTTYPE") = "VI", "display:inline;margin-top:4px;", "display:none;"), System.Globalization.CultureInfo.CurrentCulture))
+            target.SetDataBoundString(6, If(container.DataItem("PTC_PTTYPE") IsNot DBNull.Value AndAlso container.DataItem("PTC_PTTYPE") = "VV", "display:inline;margin-top:4px;", "display:none;"))
+            target.SetDataBoundString(7, If(container.DataItem("PTC_PTTYPE") IsNot DBNull.Value AndAlso container.DataItem("PTC_PTTYPE") = "VI", "display:inline;margin-top:4px;", "display:none;"))
             ' The emergency image and the HP badge each show only when their column equals "Y";
             ' any other value hides them.
-            target.SetDataBoundString(8, System.Convert.ToString(If(container.DataItem("BMC_ER") = "Y", "display:block;", "display:none;"), System.Globalization.CultureInfo.CurrentCulture))
-            target.SetDataBoundString(9, System.Convert.ToString(If(container.DataItem("BMC_PRIORITY") = "Y", "display:block;", "display:none;"), System.Globalization.CultureInfo.CurrentCulture))
+            target.SetDataBoundString(8, If(container.DataItem("BMC_ER") = "Y", "display:block;", "display:none;"))
+            target.SetDataBoundString(9, If(container.DataItem("BMC_PRIORITY") = "Y", "display:block;", "display:none;"))
         End Sub
 
         <System.Diagnostics.DebuggerNonUserCode()>
@@ -1143,7 +1127,7 @@ Namespace ASP
             Dim container As RepeaterItem = CType(target.BindingContainer, RepeaterItem)
             ' The remarks icon is hidden only when Remarks, PRODESC and BillingRemark are all
             ' DBNull. An empty string in any of the three still shows it.
-            target.SetDataBoundString(0, System.Convert.ToString(If(IsDBNull(container.DataItem("Remarks")) AndAlso IsDBNull(container.DataItem("PRODESC")) AndAlso IsDBNull(container.DataItem("BillingRemark")), "display:none;", "display:block;"), System.Globalization.CultureInfo.CurrentCulture))
+            target.SetDataBoundString(0, If(IsDBNull(container.DataItem("Remarks")) AndAlso IsDBNull(container.DataItem("PRODESC")) AndAlso IsDBNull(container.DataItem("BillingRemark")), "display:none;", "display:block;"))
             target.SetDataBoundString(1, System.Web.HttpUtility.HtmlEncode(System.Convert.ToString(container.DataItem("Remarks"), System.Globalization.CultureInfo.CurrentCulture)))
         End Sub
 
@@ -1170,9 +1154,8 @@ Namespace ASP
         ''' </summary>
         <System.Diagnostics.DebuggerNonUserCode()>
         Private Sub __BuildControl__control18(ByVal __ctrl As Control)
-            Dim rowStart As DataBoundLiteralControl = Me.__BuildControl__control19()
             Dim __parser As IParserAccessor = __ctrl
-            __parser.AddParsedSubObject(rowStart)
+            __parser.AddParsedSubObject(Me.__BuildControl__control19())
             __parser.AddParsedSubObject(Me.__BuildControl__control20())
             __parser.AddParsedSubObject(Me.__BuildControl__control21())
             __parser.AddParsedSubObject(Me.__BuildControl__control22())
@@ -1295,7 +1278,7 @@ Namespace ASP
             __ctrl.CssClass = "NewButton"
             CType(__ctrl, IAttributeAccessor).SetAttribute("Style", "margin-left: 5px;" & vbCrLf & "                                        width: 100px;")
             __ctrl.Text = "Update"
-            __ctrl.TabIndex = CShort(15)
+            __ctrl.TabIndex = 15
             Return __ctrl
         End Function
 
@@ -1530,8 +1513,7 @@ Namespace ASP
 
         <System.Diagnostics.DebuggerNonUserCode()>
         Private Sub __BuildControl__control47(ByVal __ctrl As UpdatePanelTriggerCollection)
-            Dim processTrigger As AsyncPostBackTrigger = Me.__BuildControl__control48()
-            __ctrl.Add(processTrigger)
+            __ctrl.Add(Me.__BuildControl__control48())
         End Sub
 
         <System.Diagnostics.DebuggerNonUserCode()>
@@ -1554,13 +1536,11 @@ Namespace ASP
             __parser.AddParsedSubObject(New LiteralControl(vbCrLf & "    "))
             ' The progress control sits outside UpdHome, so a partial update of the panel does not
             ' replace it while it is showing.
-            Dim progress As UpdateProgress = Me.__BuildControlUpdateProgress1()
-            __parser.AddParsedSubObject(progress)
+            __parser.AddParsedSubObject(Me.__BuildControlUpdateProgress1())
             __parser.AddParsedSubObject(New LiteralControl(vbCrLf & "    "))
             ' The update panel follows the progress control inside the same content area; both
             ' must stay within ContentPlaceHolder1.
-            Dim panel As UpdatePanel = Me.__BuildControlUpdHome()
-            __parser.AddParsedSubObject(panel)
+            __parser.AddParsedSubObject(Me.__BuildControlUpdHome())
             __parser.AddParsedSubObject(New LiteralControl(vbCrLf))
         End Sub
 
