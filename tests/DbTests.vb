@@ -5,13 +5,13 @@ Public Class DbTests
     Private objRad As New RadiologyBLL
 
     Public Sub New()
-        Sql(IO.File.ReadAllText(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "schema.sql")))
-        Sql("INSERT INTO outlet VALUES (@p0, @p1)", "OUT1", "MAIN")
-        Sql("INSERT INTO doctor VALUES (@p0, @p1), (@p2, @p3)", "D01", "ANITA RAO", "D02", "JOHN MATHEW")
-        Sql("INSERT INTO procgroup VALUES (@p0, @p0, @p1, @p0), (@p2, @p2, @p1, @p2), (@p3, @p3, @p1, @p3), (@p4, @p4, @p5, @p4)", "CT", "RAD", "XR", "MR", "LB", "LAB")
-        Sql("INSERT INTO procmast VALUES (@p0, @p1, @p2), (@p3, @p4, @p5), (@p6, @p7, @p8), (@p9, @p10, @p11)",
+        DataAccess.GetTable(IO.File.ReadAllText(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "schema.sql")))
+        DataAccess.GetTable("INSERT INTO outlet VALUES (@p0, @p1)", "OUT1", "MAIN")
+        DataAccess.GetTable("INSERT INTO doctor VALUES (@p0, @p1), (@p2, @p3)", "D01", "ANITA RAO", "D02", "JOHN MATHEW")
+        DataAccess.GetTable("INSERT INTO procgroup VALUES (@p0, @p0, @p1, @p0), (@p2, @p2, @p1, @p2), (@p3, @p3, @p1, @p3), (@p4, @p4, @p5, @p4)", "CT", "RAD", "XR", "MR", "LB", "LAB")
+        DataAccess.GetTable("INSERT INTO procmast VALUES (@p0, @p1, @p2), (@p3, @p4, @p5), (@p6, @p7, @p8), (@p9, @p10, @p11)",
             "CT01", "CT BRAIN", "CT", "XR01", "X-RAY CHEST", "XR", "MR01", "MRI BRAIN", "MR", "LB01", "BRAIN NATRIURETIC PEPTIDE", "LB")
-        Sql("INSERT INTO usergroup VALUES (@p0, @p1), (@p0, @p2), (@p0, @p3), (@p4, @p5)", "ADMIN", "CT", "XR", "LB", "OTHER", "MR")
+        DataAccess.GetTable("INSERT INTO usergroup VALUES (@p0, @p1), (@p0, @p2), (@p0, @p3), (@p4, @p5)", "ADMIN", "CT", "XR", "LB", "OTHER", "MR")
         Dim dtAt As DateTime = Today.AddHours(10)
         Bill(1, dtAt, "OUT1", "HO1", "P000012", "RAVI KUMAR", "GN", "C", "O", "D01", "N", "N", "CT01", Nothing)
         Bill(2, dtAt, "OUT1", "HO1", "P000013", "MARY JOSEPH", "VI", "R", "O", "D02", "N", "Y", "XR01", Nothing)
@@ -23,22 +23,10 @@ Public Class DbTests
 
     ' slno, date, outlet, HO, patient no, name, patient type, payment type, OP/IP, doctor, emergency, priority, procedure, order no
     Private Sub Bill(ParamArray v() As Object)
-        Sql("INSERT INTO billmast (bmc_slno, bm_no, bmd_date, ou_code, ho_code, pt_no, ptc_name, bmc_ptcode, bmc_cacr, bmc_ipop, do_code, bmc_er, bmc_priority)" &
+        DataAccess.GetTable("INSERT INTO billmast (bmc_slno, bm_no, bmd_date, ou_code, ho_code, pt_no, ptc_name, bmc_ptcode, bmc_cacr, bmc_ipop, do_code, bmc_er, bmc_priority)" &
             " VALUES (@p0, lpad(@p0::text, 6, '0'), @p1, @p2, @p3, @p4, @p5, @p6, @p7, @p8, @p9, @p10, @p11);" &
             " INSERT INTO billdetl (bmc_slno, bmc_cnt, pd_code, bmc_ordno) VALUES (@p0, 1, @p12, @p13)", v)
     End Sub
-
-    Friend Shared Function Sql(ByVal strSql As String, ParamArray v() As Object) As DataTable
-        Dim objTable As New DataTable
-        Using objCon As New NpgsqlConnection(System.Configuration.ConfigurationManager.ConnectionStrings("DBConnection").ConnectionString),
-              objCmd As New NpgsqlCommand(strSql, objCon), objAdapter As New NpgsqlDataAdapter(objCmd)
-            For i As Integer = 0 To v.Length - 1
-                objCmd.Parameters.AddWithValue("p" & i, If(v(i), DBNull.Value))
-            Next
-            objAdapter.Fill(objTable)
-        End Using
-        Return objTable
-    End Function
 
     Private Shared Function Column(ByVal objTable As DataTable, ByVal name As String) As String
         Return String.Join(",", objTable.Rows.Cast(Of DataRow)().Select(Function(r) r(name).ToString()))
@@ -91,7 +79,7 @@ Public Class DbTests
         Assert.Equal(8, objRad.GetNextOrderNo(2025, "HO1").Rows(0)("RadSerial"))
         Assert.Equal(1, objRad.GetNextOrderNo(2026, "HO1").Rows(0)("RadSerial"))
         Assert.Equal(1, objRad.GetNextOrderNo(2025, "HO2").Rows(0)("RadSerial"))
-        Dim objLines As DataTable = Sql("SELECT bmc_ordno, fl_code, bmn_films, bmc_accuser, bmd_accdate IS NOT NULL AS dated FROM billdetl WHERE bmc_slno IN (1, 2) ORDER BY bmc_slno")
+        Dim objLines As DataTable = DataAccess.GetTable("SELECT bmc_ordno, fl_code, bmn_films, bmc_accuser, bmd_accdate IS NOT NULL AS dated FROM billdetl WHERE bmc_slno IN (1, 2) ORDER BY bmc_slno")
         Assert.Equal("CT1|F1|2|ADMIN|True", String.Join("|", objLines.Rows(0).ItemArray))
         Assert.Equal("XR7||0|ADMIN|True", String.Join("|", objLines.Rows(1).ItemArray))
         Assert.Equal("000003", List("CT,XR", Today, Today))

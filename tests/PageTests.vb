@@ -7,11 +7,11 @@ Public Class PageTests
 
     Public Sub New()
         Dim strDir As String = AppDomain.CurrentDomain.BaseDirectory
-        DbTests.Sql(IO.File.ReadAllText(IO.Path.Combine(strDir, "schema.sql")) & IO.File.ReadAllText(IO.Path.Combine(strDir, "sample.sql")))
+        DataAccess.GetTable(IO.File.ReadAllText(IO.Path.Combine(strDir, "schema.sql")) & IO.File.ReadAllText(IO.Path.Combine(strDir, "sample.sql")))
     End Sub
 
-    Private Shared Function Scalar(ByVal strSql As String) As String
-        Return Convert.ToString(DbTests.Sql(strSql).Rows(0)(0))
+    Private Shared Function Scalar(ByVal strSql As String, ParamArray v() As Object) As String
+        Return Convert.ToString(DataAccess.GetTable(strSql, v).Rows(0)(0))
     End Function
 
     Private Function Send(ByVal url As String, Optional ByVal body As String = Nothing, Optional ByVal type As String = "application/x-www-form-urlencoded") As HttpResponseMessage
@@ -146,7 +146,7 @@ Public Class PageTests
         Assert.Contains("BarcodePrintConfirmation();", html)
         Assert.Contains("$('#divSaveMessage').text('Data Updated')", html)
         Assert.Equal("2:1:CT1:F2:3:ADMIN|3:1:CT2:-:0:ADMIN", Scalar("SELECT string_agg(concat_ws(':', bmc_slno, bmc_cnt, bmc_ordno, coalesce(fl_code, '-'), bmn_films, bmc_accuser), '|' ORDER BY bmc_slno) FROM billdetl WHERE bmc_ordno IS NOT NULL"))
-        Assert.Equal("2", Scalar("SELECT lastserial FROM radserial WHERE ho_code = 'HO1' AND yr = " & Today.Year))
+        Assert.Equal("2", Scalar("SELECT lastserial FROM radserial WHERE ho_code = @p0 AND yr = @p1", "HO1", Today.Year))
         Assert.Equal("3", Values(Open(), "hidSerialNo"))
     End Sub
 
@@ -164,7 +164,7 @@ Public Class PageTests
         Assert.Contains("InsertDoctor(\u0027JOHN MATHEW\u0027,\u0027D02\u0027)", PageMethod("LoadAjax", "{""paramData"":{""Type"":""Doctor"",""sFilter"":""jo""}}"))
         Assert.Contains("InsertPatientTypes(\u0027VVIP\u0027,\u0027VV\u0027)", PageMethod("LoadAjax", "{""paramData"":{""Type"":""PatientType"",""sFilter"":""vv""}}"))
         Assert.Contains("InsertInvestigation(\u0027USG ABDOMEN\u0027,\u0027US01\u0027)", PageMethod("LoadAjax", "{""paramData"":{""Type"":""Investigation"",""sFilter"":""usg""}}"))
-        DbTests.Sql("INSERT INTO procmast VALUES (@p0, @p1, @p2)", "CT03", "CT BRAIN (PLAIN)", "CT")
+        DataAccess.GetTable("INSERT INTO procmast VALUES (@p0, @p1, @p2)", "CT03", "CT BRAIN (PLAIN)", "CT")
         Assert.Contains("InsertInvestigation(\u0027CT BRAIN (PLAIN)\u0027,\u0027CT03\u0027)", PageMethod("LoadAjax", "{""paramData"":{""Type"":""Investigation"",""sFilter"":""(plain""}}"))
         Assert.Contains("No Data Found", PageMethod("LoadAjax", "{""paramData"":{""Type"":""Investigation"",""sFilter"":""zzz""}}"))
         Assert.Equal("{""d"":""""}", PageMethod("LoadAjax", "{""paramData"":{""Type"":""Doctor"",""sFilter"":""zzz""}}"))
